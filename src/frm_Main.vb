@@ -49,6 +49,8 @@ Public Class frm_Main
         Dim w_file_chk As Boolean
         Dim w_rtn As DialogResult
 
+        ' Mono raises Load again when a ShowInTaskbar change re-creates the handle; it runs once.
+        If w_Path <> "" Then Exit Sub
         On Error GoTo ErrorTrapL
         w_command = ""
         ' The command-line argument names a saved list file in the program folder; an empty
