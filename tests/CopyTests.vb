@@ -1,5 +1,3 @@
-Imports SuBackup
-
 ''' <summary>実行: copy and move of file and folder rows, the newer-only rule, saved lists and unattended runs.</summary>
 Public Class CopyTests
     Inherits ProgramTest

@@ -1,6 +1,3 @@
-Imports System.Reflection
-Imports System.Text
-
 ''' <summary>
 ''' Answers the program's modal message boxes (Yes/No/OK as the test queues them, OK when the
 ''' queue is empty) and records their text; hands any other modal dialog to the test's action.
@@ -79,8 +76,8 @@ Public MustInherit Class ProgramTest
     End Function
 
     ''' <summary>SuBackup.ini in the current folder, where Ini_Read looks for it.</summary>
-    Protected Sub WriteIni(Optional ByVal log As String = "0", Optional ByVal marker As String = ";*")
-        File.WriteAllText("SuBackup.ini", marker & " New:2009/10/15" & vbCrLf & "LOG=" & log & vbCrLf & _
+    Protected Sub WriteIni(Optional ByVal marker As String = ";*")
+        File.WriteAllText("SuBackup.ini", marker & " New:2009/10/15" & vbCrLf & "LOG=0" & vbCrLf & _
                           "LOGDIR=" & Dir & vbCrLf & "KBN=0" & vbCrLf)
     End Sub
 

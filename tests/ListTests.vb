@@ -1,5 +1,3 @@
-Imports SuBackup
-
 ''' <summary>The list of copy pairs and the path and text rules it rests on.</summary>
 Public Class ListTests
     Inherits ProgramTest

@@ -1,5 +1,3 @@
-Imports SuBackup
-
 ''' <summary>The settings dialog (設定).</summary>
 Public Class SettingsTests
     Inherits ProgramTest

@@ -1,5 +1,3 @@
-Imports SuBackup
-
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 ''' <summary>Start, settings file, password registration and log file.</summary>
@@ -10,7 +8,7 @@ Public Class StartTests
     Public Sub StartReadsIniLogsAndListsTitles()
         Dim w_dat As String = Path.Combine(Path.GetDirectoryName(Application.ExecutablePath), "StartTest.DAT")
         File.WriteAllText(w_dat, "")
-        WriteIni(log:="0")
+        WriteIni()
         Try
             Dim w_msgs = Start()
             Assert.Equal(Dir, frm_Main.w_ini_logdir)
