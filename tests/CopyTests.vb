@@ -28,7 +28,7 @@ Public Class CopyTests
         Start()
         ExecuteThreeRows()
         Assert.Equal({"A", "D"}, {ReadFile("src\a.txt"), ReadFile("tree\sub\deep\d.txt")})
-        Assert.Equal(2, LogText().Split({"<Copy 2>"}, StringSplitOptions.None).Length - 1)
+        Assert.Equal(2, LogCount("<Copy 2>"))
     End Sub
 
     <Fact>
@@ -55,7 +55,7 @@ Public Class CopyTests
 
         Execute()
         Assert.Equal({"same", "newer", "newer"}, {ReadFile("dst\a.txt"), ReadFile("dst\b.txt"), ReadFile("out\c.txt")})
-        Assert.Equal(3, LogText().Split({"<Purge >"}, StringSplitOptions.None).Length - 1)
+        Assert.Equal(3, LogCount("<Purge >"))
     End Sub
 
     <Fact>
@@ -95,9 +95,8 @@ Public Class CopyTests
             Assert.True(Main.p_Copy_exe())
             Assert.Empty(w_msg.Texts)
         End Using
-        Dim w_log = LogText()
-        Assert.Equal(1, w_log.Split({"[処理開始]"}, StringSplitOptions.None).Length - 1)
-        Assert.Equal(1, w_log.Split({"<Copy 1>"}, StringSplitOptions.None).Length - 1)
+        Assert.Equal(1, LogCount("[処理開始]"))
+        Assert.Equal(1, LogCount("<Copy 1>"))
         Assert.Equal(0, Main.pbar_進捗.Value)
     End Sub
 

@@ -106,6 +106,10 @@ Public MustInherit Class ProgramTest
         Return File.ReadAllText(w_log, Encoding.GetEncoding("shift_jis"))
     End Function
 
+    Protected Function LogCount(ByVal tag As String) As Integer
+        Return LogText().Split({tag}, StringSplitOptions.None).Length - 1
+    End Function
+
     Public Sub Dispose() Implements IDisposable.Dispose
         ' Takes off the queue the quit message that an Application.Exit of the program posted.
         Application.DoEvents()
