@@ -72,4 +72,62 @@ Public Class ListTests
         Assert.Equal("abcd", Main.fStrCut("abcdef", 4))
         Assert.Equal("", Main.fStrCut("", 4))
     End Sub
+
+    <Fact>
+    Public Sub DroppedFileFillsTheBox()
+        Dim w_file = MakeFile("a.txt", "a", Now)
+        For Each w_box In {Main.txt_コピー元, Main.txt_コピー先}
+            For Each w_data In {New DataObject("Text", "x"), New DataObject(DataFormats.FileDrop, {w_file})}
+                Dim w_args As New DragEventArgs(w_data, 0, 0, 0, DragDropEffects.All, DragDropEffects.None)
+                For Each w_event In {"OnDragEnter", "OnDragDrop"}
+                    GetType(Control).GetMethod(w_event, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(w_box, {w_args})
+                Next
+                ' Only a file drop is taken.
+                Assert.Equal(w_data.GetDataPresent(DataFormats.FileDrop), w_args.Effect = DragDropEffects.Copy)
+            Next
+            Assert.Equal(w_file, w_box.Text)
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub HideAndShowTheListsAndMinimumSize()
+        WriteIni()
+        Start()
+        Dim w_height = Main.Height
+        Main.btn_非表示.PerformClick()
+        Assert.Equal(165, Main.Height)
+        Assert.False(Main.lst_コピー元.Visible Or Main.lst_コピー先.Visible Or Main.btn_非表示.Enabled)
+        Main.btn_表示.PerformClick()
+        Assert.Equal(w_height, Main.Height)
+        Assert.True(Main.lst_コピー元.Visible And Main.lst_コピー先.Visible And Main.btn_非表示.Enabled)
+        Main.Width = 500
+        Assert.Equal(700, Main.Width)
+    End Sub
+
+    <Fact>
+    Public Sub EnterMovesToTheNextBox()
+        WriteIni()
+        Start()
+        ' Mono sends keys to the window that the window manager reports as active, and moves the
+        ' focus on Tab in a message loop only, as the program's own Application.Run.
+        Main.txt_コピー元.Focus()
+        Dim w_wait = Now.AddSeconds(10)
+        Dim w_next As String = ""
+        Dim w_sent As Boolean
+        Using w_timer As New Timer With {.Interval = 50, .Enabled = True}
+            AddHandler w_timer.Tick, Sub()
+                                         If Main.ActiveControl IsNot Main.txt_コピー元 OrElse Now > w_wait Then
+                                             w_next = Main.ActiveControl.Name
+                                             Application.ExitThread()
+                                         ElseIf Form.ActiveForm IsNot Main Then
+                                             Main.Activate()
+                                         ElseIf Not w_sent Then
+                                             w_sent = True
+                                             SendKeys.Send("{Enter}")
+                                         End If
+                                     End Sub
+            Application.Run()
+        End Using
+        Assert.Equal("txt_コピー先", w_next)
+    End Sub
 End Class

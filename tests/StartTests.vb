@@ -94,4 +94,25 @@ Public Class StartTests
         Assert.Equal(14, w_lines.Length)
         Assert.EndsWith("[テスト] 二行目", w_lines(13))
     End Sub
+
+    <Fact>
+    Public Sub ExitAsksToSaveThenToEnd()
+        WriteIni()
+        Start()
+        AddRow(MakeFile("a.txt", "a", Now), Win(""))
+        Using w_msg As New MsgAnswer(DialogResult.No, DialogResult.No)
+            Main.btn_終了.PerformClick()
+            Assert.Equal({"コピー情報が保存されていません。保存しますか？", "終了しますか？"}, w_msg.Texts)
+        End Using
+        ' The close box is refused too.
+        Main.Close()
+        Assert.True(Main.Visible)
+        Assert.Equal(0, LogCount("[処理終了]"))
+
+        Using w_msg As New MsgAnswer(DialogResult.No, DialogResult.Yes)
+            Main.btn_終了.PerformClick()
+        End Using
+        Assert.False(Main.Visible)
+        Assert.Matches("\[処理終了\] ファイルコピー -+\s*$", LogText())
+    End Sub
 End Class
