@@ -117,7 +117,7 @@ Public Class ListTests
         Using w_timer As New Timer With {.Interval = 50, .Enabled = True}
             AddHandler w_timer.Tick, Sub()
                                          If Main.ActiveControl IsNot Main.txt_コピー元 OrElse Now > w_wait Then
-                                             w_next = Main.ActiveControl.Name
+                                             w_next = Main.ActiveControl?.Name
                                              Application.ExitThread()
                                          ElseIf Form.ActiveForm IsNot Main Then
                                              Main.Activate()
