@@ -8,10 +8,10 @@ Public Class frm_Main
     ''' parent folders.
     ''' </summary>
     Declare Function SHCreateDirectoryEx Lib "shell32" Alias "SHCreateDirectoryExA" ( _
-                                                    ByVal hwnd As Integer, _
+                                                    ByVal hwnd As IntPtr, _
                                                     <MarshalAs(UnmanagedType.VBByRefStr)> ByRef _
                                                     pszPath As String, _
-                                                    ByVal psa As Long) _
+                                                    ByVal psa As IntPtr) _
                                                     As Integer
 
     Private w_リスト表示_flg As Boolean
@@ -31,6 +31,7 @@ Public Class frm_Main
     Private w_タイトル名 As String
     Private w_noClose As Boolean
     Private w_Drive() As String
+    Private w_error_cnt As Long
 
 #Region "定数 Const"
     Private Const w_DAT As String = ".DAT"
@@ -556,6 +557,15 @@ ErrorTrapL:
         With lst_コピー元
             If .SelectedIndex <> -1 Then
                 w_リスト削除_flg = True
+                w_変更_flg = True
+                ' The row chosen by 変更Menu moves up when a row above it goes; deleting that row
+                ' itself ends the change.
+                If w_リスト変更_idx = .SelectedIndex Then
+                    w_リスト変更_idx = -1
+                    btn_リスト登録.Text = "リスト登録"
+                ElseIf w_リスト変更_idx > .SelectedIndex Then
+                    w_リスト変更_idx -= 1
+                End If
 
                 ' The source row goes first; with mirroring off, the destination list still has
                 ' the same index selected.
@@ -681,7 +691,7 @@ ErrorTrapL:
         Dim w_DirInfo As System.IO.DirectoryInfo
 
         Dim w_file_cnt As Long = 0
-        Dim w_error_cnt As Long = 0
+        w_error_cnt = 0
         Dim w_コピー元_err_cnt As Long = 0
         Dim w_コピー先_err_cnt As Long = 0
         Dim w_コピー元dir_err_msg As String = ""
@@ -704,8 +714,8 @@ ErrorTrapL:
         ' Errors during the pre-checks jump to ErrorTrapL, which logs them and returns False
         ' before anything is copied.
         On Error GoTo ErrorTrapL
-        ' The logged list path is built from the current directory.
-        w_rtn = p_LogOut("Copy情報", System.IO.Directory.GetCurrentDirectory & "\" & w_タイトル名 & w_DAT)
+        ' The logged list path is the list file in the program folder.
+        w_rtn = p_LogOut("Copy情報", w_FolderName & w_タイトル名 & w_DAT)
 
         '2008/10/23
         sakuseki = ""
@@ -828,6 +838,12 @@ ErrorTrapL:
                     If w_dir_chk = 1 Then
                         '2008/10/31 コピー先：フォルダ指定
                         w_forword_text = lst_コピー先.Items(w_Work) & "\" & w_back_text
+                        ' A file of the same name in that folder is compared and replaced as a file
+                        ' destination.
+                        If p_dir_Check(w_forword_text) = 0 Then
+                            w_dir_chk = 0
+                            w_forword_chk = IO.File.GetLastWriteTime(w_forword_text)
+                        End If
                     End If
                     If w_dir_chk = -1 Then
                         w_forword_text = lst_コピー先.Items(w_Work)
@@ -875,8 +891,8 @@ ErrorTrapL:
                             End If
                         End If
                     Else
-                        ' Here the destination is a folder or a missing path, so there is nothing
-                        ' to delete before the move.
+                        ' Here no file of that name is at the destination, so there is nothing to
+                        ' delete before the move.
                         System.IO.File.Move(lst_コピー元.Items(w_Work), w_forword_text)
                         '常に移動 2010-10-06 MOVE
                         If w_File_err Then
@@ -904,8 +920,8 @@ ErrorTrapL:
 
         Next
 
-        ' Only errors counted by ErrorTrapL2 make the result False. GetAllFiles logs its own
-        ' errors without counting them here.
+        ' Only errors counted by ErrorTrapL2, or by GetAllFiles for a folder row, make the result
+        ' False.
         If w_error_cnt = 0 Then
             p_Copy_exe = True
         Else
@@ -1043,7 +1059,7 @@ ErrorTrapL2:
 
 #Region "タイトル選択処理 e_cmb_タイトル"
     Private Function cmb_タイトル_選択(ByVal w_item As String) As Boolean
-        Dim sr As StreamReader
+        Dim sr As StreamReader = Nothing
         Dim w_cnt As Integer = -1
         Dim w_dat_name As String
         Dim w_rtn As DialogResult
@@ -1081,13 +1097,15 @@ ErrorTrapL2:
                 txt_コピー先.Text = ""
                 lst_コピー元.Items.Clear()
                 lst_コピー先.Items.Clear()
-                ' The list file is opened by bare name, relative to the current directory.
-                sr = New StreamReader(cmb_タイトル.SelectedItem.ToString & w_DAT, System.Text.Encoding.Default)
+                ' The list file is opened in the program folder, where p_dat_write saves it.
+                sr = New StreamReader(w_FolderName & cmb_タイトル.SelectedItem.ToString & w_DAT, System.Text.Encoding.Default)
                 While sr.Peek() <> -1
                     '文字の最後まで繰り返す
                     w_array = sr.ReadLine().Split("⇒"c)
-                    lst_コピー元.Items.Add(w_array(0))
+                    ' The destination is added first: a line without "⇒" throws before either
+                    ' list gets a row, so the two lists stay paired.
                     lst_コピー先.Items.Add(w_array(1))
+                    lst_コピー元.Items.Add(w_array(0))
                 End While
                 sr.Close()
                 '閉じる
@@ -1099,6 +1117,7 @@ ErrorTrapL2:
             End If
 
         Catch gomi As Exception
+            If sr IsNot Nothing Then sr.Close()
             cmb_タイトル_選択 = False
         End Try
 
@@ -1162,6 +1181,8 @@ ErrorTrapL2:
             w_コピー先枝 = ""
 
             For Each w_file In w_Files
+                ' A failed file is logged and counted, and the next file follows.
+                Try
 
                 '//////////////////////////////////
                 'コピー先のレベル作成
@@ -1195,7 +1216,9 @@ ErrorTrapL2:
                                 '183:既存のファイルを作成することはできません
                             Else
                                 ' Any other result leaves this folder and its subfolders
-                                ' unprocessed, with no log line.
+                                ' unprocessed, logged and counted as an error.
+                                w_rtn = p_LogOut("*Error 3", sourDirectory & "から" & w_テスト & "のコピーでエラー発生")
+                                w_error_cnt += 1
                                 Exit Sub
                             End If
                         End If
@@ -1257,6 +1280,10 @@ ErrorTrapL2:
                 If w_command.Length = 0 Then
                     pbar_進捗.Value += 1
                 End If
+                Catch
+                    w_rtn = p_LogOut("*Error 2", Err().Description)
+                    w_error_cnt += 1
+                End Try
             Next
 
 
@@ -1272,6 +1299,7 @@ ErrorTrapL2:
 
         Catch gomi As Exception
             w_rtn = p_LogOut("*Error 2", Err().Description)
+            w_error_cnt += 1
         End Try
     End Sub
 #End Region

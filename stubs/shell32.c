@@ -27,7 +27,8 @@ int SHCreateDirectoryExA(void *hwnd, const char *path, void *psa)
         if (buf[i] != '/' && buf[i] != '\0')
             continue;
         buf[i] = '\0';
-        if (!is_dir(buf) && mkdir(buf, 0777) != 0)
+        /* A file in the way of a middle level fails at the next level (3, ERROR_PATH_NOT_FOUND). */
+        if (!is_dir(buf) && mkdir(buf, 0777) != 0 && (errno != EEXIST || path[i] == '\0'))
             return errno == EACCES ? 5 : errno == EEXIST ? 80 : 3;
         buf[i] = path[i] == '\0' ? '\0' : '/';
     }

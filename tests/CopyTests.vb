@@ -36,6 +36,8 @@ Public Class CopyTests
         WriteIni()
         Start()
         frm_Main.w_ini_kbn = 1
+        ' The destination folder of the second row already holds an older b.txt.
+        MakeFile("dst\b.txt", "old", Now.AddDays(-1))
         ExecuteThreeRows()
         Assert.Empty(Directory.GetFiles(Path.Combine(Dir, "src")))
         Assert.Empty(Directory.GetFiles(Path.Combine(Dir, "tree", "sub", "deep")))
@@ -52,10 +54,11 @@ Public Class CopyTests
         MakeFile("tree\c.txt", "C", w_time)
         MakeFile("out\c.txt", "newer", w_time.AddDays(1))
         AddRow(Win("tree"), Win("out"))
+        AddRow(Win("src\b.txt"), Win("dst"))
 
         Execute()
         Assert.Equal({"same", "newer", "newer"}, {ReadFile("dst\a.txt"), ReadFile("dst\b.txt"), ReadFile("out\c.txt")})
-        Assert.Equal(3, LogCount("<Purge >"))
+        Assert.Equal(4, LogCount("<Purge >"))
     End Sub
 
     <Fact>
@@ -83,6 +86,24 @@ Public Class CopyTests
     End Sub
 
     <Fact>
+    Public Sub FolderRowErrorsAreCountedAndTheRestCopied()
+        WriteIni()
+        Start()
+        MakeFile("tree\a.txt", "A", Now)
+        MakeFile("tree\sub\b.txt", "B", Now)
+        MakeFile("tree\x\deep\c.txt", "C", Now)
+        ' A file stands where the branch x must be made.
+        MakeFile("out\x", "file", Now)
+        AddRow(Win("tree"), Win("out"))
+        ' a.txt is open in another program.
+        Using w_open As New FileStream(Path.Combine(Dir, "tree", "a.txt"), FileMode.Open, FileAccess.Read, FileShare.None)
+            Assert.False(Main.p_Copy_exe())
+        End Using
+        Assert.Equal("B", ReadFile("out\sub\b.txt"))
+        Assert.Equal({1, 1}, {LogCount("[*Error 2]"), LogCount("[*Error 3]")})
+    End Sub
+
+    <Fact>
     Public Sub UnattendedRunCopiesOnce()
         WriteIni()
         Start()
@@ -102,9 +123,8 @@ Public Class CopyTests
 
     <Fact>
     Public Sub SaveUnderTitleAndLoadItBack()
-        ' Lists are saved beside the exe and read from the current folder: the program runs from its own folder.
+        ' Lists are saved and read beside the exe, whatever the current folder that holds the ini.
         Dim w_prog = Path.GetDirectoryName(Application.ExecutablePath)
-        Directory.SetCurrentDirectory(w_prog)
         WriteIni()
         Try
             Start()
@@ -126,7 +146,6 @@ Public Class CopyTests
             Assert.Equal({Win("")}, Main.lst_コピー先.Items.Cast(Of String))
         Finally
             File.Delete(Path.Combine(w_prog, "一時.DAT"))
-            File.Delete(Path.Combine(w_prog, "SuBackup.ini"))
         End Try
     End Sub
 End Class

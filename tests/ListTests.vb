@@ -28,6 +28,15 @@ Public Class ListTests
         Assert.Equal({c}, Main.lst_コピー先.Items.Cast(Of String))
         Assert.Equal("001", Main.lbl_リスト件数.Text)
 
+        ' The row chosen for a change moves up when a row above it is deleted.
+        AddRow(b, a)
+        Main.lst_コピー元.SelectedIndex = 1
+        Main.変更Menu.PerformClick()
+        Main.lst_コピー元.SelectedIndex = 0
+        Main.削除Menu.PerformClick()
+        AddRow(b, c)
+        Assert.Equal({c}, Main.lst_コピー先.Items.Cast(Of String))
+
         Main.btn_cls.PerformClick()
         Assert.Equal(0, Main.lst_コピー元.Items.Count + Main.lst_コピー先.Items.Count)
         Assert.Equal("000", Main.lbl_リスト件数.Text)
