@@ -697,7 +697,7 @@ ErrorTrapL:
         Dim w_コピー元dir_err_msg As String = ""
         Dim w_コピー先dir_err_msg As String = ""
 
-        Dim sakuseki As String
+        Dim w_err_text As String
         Dim w_Work As Integer
         ' One flag per list row, set to 1 when the row's source or destination fails the check so
         ' the copy loop skips it. Rows of the two lists are paired by index, so both lists must
@@ -718,7 +718,7 @@ ErrorTrapL:
         w_rtn = p_LogOut("Copy情報", w_FolderName & w_タイトル名 & w_DAT)
 
         '2008/10/23
-        sakuseki = ""
+        w_err_text = ""
 
         ' This first pass counts the files so the progress bar maximum matches the later
         ' increments: 1 for a file entry, and the recursive file count for a folder entry.
@@ -735,14 +735,14 @@ ErrorTrapL:
                 w_err_Work(w_Work) = 1
 
                 w_コピー元_err_cnt += 1
-                sakuseki = sakuseki & lst_コピー元.Items(w_Work) & " / "
+                w_err_text = w_err_text & lst_コピー元.Items(w_Work) & " / "
             End If
         Next
 
         If w_コピー元_err_cnt <> 0 Then
-            w_rtn = p_LogOut("*Error 0", sakuseki & "コピー元で利用不可のドライブ指定")
+            w_rtn = p_LogOut("*Error 0", w_err_text & "コピー元で利用不可のドライブ指定")
         End If
-        sakuseki = ""
+        w_err_text = ""
 
         For w_Work = 0 To lst_コピー先.Items.Count - 1
             w_err_chk = p_dir_Check(lst_コピー先.Items(w_Work))
@@ -750,12 +750,12 @@ ErrorTrapL:
                 w_err_Work(w_Work) = 1
 
                 w_コピー先_err_cnt += 1
-                sakuseki = sakuseki & lst_コピー先.Items(w_Work) & " / "
+                w_err_text = w_err_text & lst_コピー先.Items(w_Work) & " / "
             End If
         Next
 
         If w_コピー先_err_cnt <> 0 Then
-            w_rtn = p_LogOut("*Error 3", sakuseki & "コピー先で利用不可のドライブ指定")
+            w_rtn = p_LogOut("*Error 3", w_err_text & "コピー先で利用不可のドライブ指定")
         End If
 
         '自動実行ではない場合
@@ -1146,7 +1146,7 @@ ErrorTrapL2:
 
     ''' <summary>
     ''' Copies or moves every file of sourDirectory into the matching branch under w_コピー先, then
-    ''' recurses into the subfolders. destDirectory holds the source folder path with a trailing
+    ''' recurses into the subfolders. w_コピー元フォルダ holds the source folder path with a trailing
     ''' backslash.
     ''' </summary>
     Public Sub GetAllFiles(ByVal sourDirectory As String, ByVal w_コピー先 As String)
@@ -1155,8 +1155,8 @@ ErrorTrapL2:
         Dim w_Files() As String
         w_Files = System.IO.Directory.GetFiles(sourDirectory)
 
-        Dim destDirectory As String
-        destDirectory = sourDirectory
+        Dim w_コピー元フォルダ As String
+        w_コピー元フォルダ = sourDirectory
 
         Dim w_rtn As Boolean
         Dim w_long As Long
@@ -1167,17 +1167,17 @@ ErrorTrapL2:
         Dim w_back_chk As System.DateTime
         Dim w_forword_chk As System.DateTime
         Dim w_コピー先枝 As String
-        Dim w_テスト As String
+        Dim w_作成フォルダ As String
         Dim w_Dirs() As String
 
         '2012/01/04
         Try
-            If Not destDirectory.EndsWith("\") Then
-                destDirectory += "\"
+            If Not w_コピー元フォルダ.EndsWith("\") Then
+                w_コピー元フォルダ += "\"
             End If
 
             w_forword_text = ""
-            w_テスト = ""
+            w_作成フォルダ = ""
             w_コピー先枝 = ""
 
             For Each w_file In w_Files
@@ -1194,20 +1194,20 @@ ErrorTrapL2:
                     Case 0
                         Exit Sub
                     Case 1
-                        w_コピー先枝 = destDirectory
+                        w_コピー先枝 = w_コピー元フォルダ
                         ' This gives the relative branch. Example: w_Folder "C:\src" and
-                        ' destDirectory "C:\src\sub\" give "\sub\", so with w_コピー先 "D:\bak" the
+                        ' w_コピー元フォルダ "C:\src\sub\" give "\sub\", so with w_コピー先 "D:\bak" the
                         ' target becomes "D:\bak\sub\".
                         w_コピー先枝 = w_コピー先枝.Replace(w_Folder, "")
                         w_forword_text = w_コピー先 & w_コピー先枝
                         If w_forword_text.EndsWith("\") Then
                             ' SHCreateDirectoryEx gets the path without its trailing backslash and
                             ' creates every missing level in one call.
-                            w_テスト = Mid(w_forword_text, 1, w_forword_text.Length - 1)
+                            w_作成フォルダ = Mid(w_forword_text, 1, w_forword_text.Length - 1)
                         End If
                         ' The folder is created inside the file loop, so a source folder without
                         ' files gets no destination folder and no log line.
-                        w_long = SHCreateDirectoryEx(0, w_テスト, 0)
+                        w_long = SHCreateDirectoryEx(0, w_作成フォルダ, 0)
 
                         If w_long <> 0 Then
                             If w_long = 80 Or w_long = 183 Then
@@ -1217,7 +1217,7 @@ ErrorTrapL2:
                             Else
                                 ' Any other result leaves this folder and its subfolders
                                 ' unprocessed, logged and counted as an error.
-                                w_rtn = p_LogOut("*Error 3", sourDirectory & "から" & w_テスト & "のコピーでエラー発生")
+                                w_rtn = p_LogOut("*Error 3", sourDirectory & "から" & w_作成フォルダ & "のコピーでエラー発生")
                                 w_error_cnt += 1
                                 Exit Sub
                             End If
@@ -1227,8 +1227,8 @@ ErrorTrapL2:
                         Exit Sub
                 End Select
 
-                w_chk = p_dir_Check(destDirectory & System.IO.Path.GetFileName(w_file))
-                w_back_chk = IO.File.GetLastWriteTime(destDirectory & System.IO.Path.GetFileName(w_file))
+                w_chk = p_dir_Check(w_コピー元フォルダ & System.IO.Path.GetFileName(w_file))
+                w_back_chk = IO.File.GetLastWriteTime(w_コピー元フォルダ & System.IO.Path.GetFileName(w_file))
                 ' w_chk now tells whether the destination file exists; the timestamps are compared
                 ' only when it is 0.
                 w_chk = p_dir_Check(w_forword_text & System.IO.Path.GetFileName(w_file))
@@ -1251,8 +1251,8 @@ ErrorTrapL2:
                                          w_back_chk.ToString("yyyy/MM/dd HH:mm:ss") & " / " & _
                                          "ｺﾋﾟｰ先:" & w_forword_chk.ToString("yyyy/MM/dd HH:mm:ss"))
                     Else
-                        System.IO.File.Copy(destDirectory & System.IO.Path.GetFileName(w_file), w_forword_text & System.IO.Path.GetFileName(w_file), True)
-                        w_rtn = p_LogOut("<Copy 2>", destDirectory & System.IO.Path.GetFileName(w_file) & _
+                        System.IO.File.Copy(w_コピー元フォルダ & System.IO.Path.GetFileName(w_file), w_forword_text & System.IO.Path.GetFileName(w_file), True)
+                        w_rtn = p_LogOut("<Copy 2>", w_コピー元フォルダ & System.IO.Path.GetFileName(w_file) & _
                                          " ⇒ " & w_forword_text & System.IO.Path.GetFileName(w_file))
                     End If
                 ElseIf w_chk = 0 Then
@@ -1265,14 +1265,14 @@ ErrorTrapL2:
                         System.IO.File.Delete(w_forword_text & System.IO.Path.GetFileName(w_file))
                         'コピー先を削除する
                         w_rtn = p_LogOut("<Delete>", w_forword_text & System.IO.Path.GetFileName(w_file))
-                        System.IO.File.Move(destDirectory & System.IO.Path.GetFileName(w_file), w_forword_text & System.IO.Path.GetFileName(w_file))
-                        w_rtn = p_LogOut("<Move  >", destDirectory & System.IO.Path.GetFileName(w_file) & _
+                        System.IO.File.Move(w_コピー元フォルダ & System.IO.Path.GetFileName(w_file), w_forword_text & System.IO.Path.GetFileName(w_file))
+                        w_rtn = p_LogOut("<Move  >", w_コピー元フォルダ & System.IO.Path.GetFileName(w_file) & _
                                          " ⇒ " & w_forword_text & System.IO.Path.GetFileName(w_file))
                     End If
                 Else
-                    System.IO.File.Move(destDirectory & System.IO.Path.GetFileName(w_file), w_forword_text & System.IO.Path.GetFileName(w_file))
+                    System.IO.File.Move(w_コピー元フォルダ & System.IO.Path.GetFileName(w_file), w_forword_text & System.IO.Path.GetFileName(w_file))
                     '常に移動
-                    w_rtn = p_LogOut("<Move  >", destDirectory & System.IO.Path.GetFileName(w_file) & _
+                    w_rtn = p_LogOut("<Move  >", w_コピー元フォルダ & System.IO.Path.GetFileName(w_file) & _
                                      " ⇒ " & w_forword_text & System.IO.Path.GetFileName(w_file))
                 End If
 
