@@ -60,32 +60,32 @@ Public Class frm_Sub
     Private Sub frm_Sub_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
 
         '画面の値を設定
-        Dim sv_LOG1 As Integer
-        ' If neither button is checked, sv_LOG1 stays 0 and counts as log output on.
-        If rdo_1.Checked Then sv_LOG1 = 0
-        If rdo_2.Checked Then sv_LOG1 = 1
+        Dim sv_LOG As Integer
+        ' If neither button is checked, sv_LOG stays 0 and counts as log output on.
+        If rdo_1.Checked Then sv_LOG = 0
+        If rdo_2.Checked Then sv_LOG = 1
 
-        Dim sv_LOG2 As Integer
-        If rdo_3.Checked Then sv_LOG2 = 0
-        If rdo_4.Checked Then sv_LOG2 = 1
+        Dim sv_KBN As Integer
+        If rdo_3.Checked Then sv_KBN = 0
+        If rdo_4.Checked Then sv_KBN = 1
 
 
         ' Prompts only when a setting differs from frm_Main's loaded values. An invalid folder
         ' cancels the close, so the dialog stays open until the folder is fixed. Answering No
         ' closes without saving.
-        If frm_Main.w_ini_log <> sv_LOG1 _
+        If frm_Main.w_ini_log <> sv_LOG _
         OrElse frm_Main.w_ini_logdir <> txt_LOGDIR.Text _
-        OrElse frm_Main.w_ini_kbn <> sv_LOG2 Then
+        OrElse frm_Main.w_ini_kbn <> sv_KBN Then
             If p_LOGDIR_Check() = False Then
                 e.Cancel = True
             Else
                 If frm_Main.p_msgbox(3, "設定情報が保存されていません。保存しますか？") = Windows.Forms.DialogResult.Yes Then
                     ' The shared sv_ini_* fields are set before Ini_Write is called.
-                    sv_ini_log = sv_LOG1
+                    sv_ini_log = sv_LOG
                     sv_ini_logdir = txt_LOGDIR.Text
-                    sv_ini_kbn = sv_LOG2
+                    sv_ini_kbn = sv_KBN
                     If frm_Main.Ini_Write() = True Then
-                        Dim weTmp As Windows.Forms.DialogResult = frm_Main.p_msgbox(0, "保存されました。" & vbCrLf & "※当プログラムを再起動する事で「有効」となります。")
+                        frm_Main.p_msgbox(0, "保存されました。" & vbCrLf & "※当プログラムを再起動する事で「有効」となります。")
                     End If
                 End If
             End If
@@ -104,8 +104,7 @@ Public Class frm_Sub
 
     Private Sub txt_LOGDIR_DragDrop(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles txt_LOGDIR.DragDrop
         If e.Data.GetDataPresent(DataFormats.FileDrop) Then
-            Dim labelText As Object = e.Data.GetData(DataFormats.FileDrop)
-            Dim paths As String() = CType(labelText, String())
+            Dim paths As String() = CType(e.Data.GetData(DataFormats.FileDrop), String())
             ' Only the first dropped item is used.
             txt_LOGDIR.Text = paths(0)
         End If
@@ -141,17 +140,17 @@ Public Class frm_Sub
     Public Function p_LOGDIR_Check() As Boolean
         p_LOGDIR_Check = False
         If txt_LOGDIR.Text.Length <= 0 Then
-            Dim weTmp As DialogResult = frm_Main.p_msgbox(2, "ﾛｸﾞ出力先ﾃﾞｨﾚｸﾄﾘを入力して下さい。")
+            frm_Main.p_msgbox(2, "ﾛｸﾞ出力先ﾃﾞｨﾚｸﾄﾘを入力して下さい。")
             Exit Function
         End If
         ' Only 0 and -1 reject. Any other result, including 1, falls through as valid.
         Select Case frm_Main.p_dir_Check(txt_LOGDIR.Text)
             Case 0
-                Dim weTmp As DialogResult = frm_Main.p_msgbox(2, "ﾌｫﾙﾀﾞを入力して下さい。")
+                frm_Main.p_msgbox(2, "ﾌｫﾙﾀﾞを入力して下さい。")
                 Exit Function
             Case 1
             Case -1
-                Dim weTmp As DialogResult = frm_Main.p_msgbox(2, "存在するﾃﾞｨﾚｸﾄﾘを入力して下さい。")
+                frm_Main.p_msgbox(2, "存在するﾃﾞｨﾚｸﾄﾘを入力して下さい。")
                 Exit Function
         End Select
         p_LOGDIR_Check = True

@@ -4,7 +4,7 @@ Public Class frm_User
     '*****************************************************************
     Private Sub btn_登録_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_登録.Click
         If txt_ﾊﾟｽﾜｰﾄﾞ.Text.Length <= 0 Then
-            Dim weTmp As DialogResult = frm_Main.p_msgbox(2, "ﾊﾟｽﾜｰﾄﾞを入力して下さい。")
+            frm_Main.p_msgbox(2, "ﾊﾟｽﾜｰﾄﾞを入力して下さい。")
             Exit Sub
         End If
 
@@ -14,7 +14,7 @@ Public Class frm_User
         frm_Sub.sv_ini_logdir = frm_Main.w_ini_logdir
         frm_Sub.sv_ini_kbn = frm_Main.w_ini_kbn
         If frm_Main.Ini_Write() = True Then
-            Dim weTmp As DialogResult = frm_Main.p_msgbox(0, "ﾊﾟｽﾜｰﾄﾞが登録されました。")
+            frm_Main.p_msgbox(0, "ﾊﾟｽﾜｰﾄﾞが登録されました。")
         End If
         Me.Close()
     End Sub
