@@ -159,12 +159,12 @@ Public Class frm_Main
         If w_command.Length = 0 Then
             ' Raising 1001 only jumps to ErrorTrapL: this is an interactive start, so no message
             ' appears and the window stays in the taskbar.
-            Err().Raise(1001, , "コマンド無し")
+            Err.Raise(1001, , "コマンド無し")
         Else
             w_text = w_FolderName & w_command
             If System.IO.File.Exists(w_text) Then
                 If cmb_タイトル_選択(w_command) = False Then
-                    Err().Raise(1002, , "タイトル選択エラー")
+                    Err.Raise(1002, , "タイトル選択エラー")
                 End If
 
                 ' During an auto run the form moves to the tray while copying, and the timer
@@ -182,15 +182,15 @@ Public Class frm_Main
                 End If
                 終了Timer.Enabled = True
             Else
-                Err().Raise(1003, , "該当ファイル無しエラー")
+                Err.Raise(1003, , "該当ファイル無しエラー")
             End If
         End If
         Exit Sub
 ErrorTrapL:
         ' Any other error number means the argument or its list could not be used; the form then
         ' stays open for interactive use.
-        If Err().Number <> 1001 Then
-            w_rtn = p_msgbox(2, "Err-Number " & Err().Number & vbCrLf & _
+        If Err.Number <> 1001 Then
+            w_rtn = p_msgbox(2, "Err-Number " & Err.Number & vbCrLf & _
                                         "コマンド [" & w_text & "] に不備があります")
         End If
         Me.ShowInTaskbar = True
@@ -932,15 +932,15 @@ ErrorTrapL:
 
 ErrorTrapL:
         p_Copy_exe = False
-        w_rtn = p_LogOut("*Error 1A", Err().Description)
+        w_rtn = p_LogOut("*Error 1A", Err.Description)
         Exit Function
 ' Any failing statement in the copy loop lands here. Resume Next goes on with the statement after
 ' the failed one, so the w_File_err checks after a Copy, Delete or Move see True and skip the
 ' success log. After a failed Delete the Move is skipped as well, and every such failure raises
 ' w_error_cnt.
 ErrorTrapL2:
-        w_rtn = p_LogOut("*Error 1", Err().Description)
-        Err().Clear()
+        w_rtn = p_LogOut("*Error 1", Err.Description)
+        Err.Clear()
         w_File_err = True
         w_error_cnt += 1
         Resume Next
@@ -1281,7 +1281,7 @@ ErrorTrapL2:
                     pbar_進捗.Value += 1
                 End If
                 Catch
-                    w_rtn = p_LogOut("*Error 2", Err().Description)
+                    w_rtn = p_LogOut("*Error 2", Err.Description)
                     w_error_cnt += 1
                 End Try
             Next
@@ -1298,7 +1298,7 @@ ErrorTrapL2:
             Next w_dir
 
         Catch gomi As Exception
-            w_rtn = p_LogOut("*Error 2", Err().Description)
+            w_rtn = p_LogOut("*Error 2", Err.Description)
             w_error_cnt += 1
         End Try
     End Sub
